@@ -1,0 +1,9 @@
+Namespace Algorithms
+
+End Namespace
+Namespace Classes
+
+End Namespace
+Namespace Exceptions
+
+End Namespace
