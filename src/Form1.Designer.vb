@@ -440,7 +440,7 @@ Partial Class Form1
         Me.StrikesLabel.Name = "StrikesLabel"
         Me.StrikesLabel.Size = New System.Drawing.Size(19, 15)
         Me.StrikesLabel.TabIndex = 204
-        Me.StrikesLabel.Text = "Init"
+        Me.StrikesLabel.Text = "0"
         Me.StrikesLabel.Visible = False
         '
         'LoggedInPanel

@@ -79,7 +79,7 @@ Public Class Form1
         Dim Post_Data = "username=" + Uri.EscapeDataString(If(Username, "")) + "&password=" + Password + "&passhash=" + Password
 
         Try
-            request = DirectCast(System.Net.HttpWebRequest.Create("https://login.example/Clan_Integration/Clan_Login.php"), System.Net.HttpWebRequest)
+            request = DirectCast(System.Net.HttpWebRequest.Create(System.Configuration.ConfigurationManager.AppSettings("LoginAddress")), System.Net.HttpWebRequest)
             request.Method = "POST"
             request.ContentType = "application/x-www-form-urlencoded"
             request.UserAgent = "EDF2025 Online Mode Editor"
@@ -503,10 +503,10 @@ Public Class Form1
         ' The label text is the state WriteFile reads, so these strings must match the ones it
         ' compares.
         If MissionsLabel.Text = "Disabled" Then
-            MissionsPictureBox.Image = My.Resources.Disabled
+            MissionsPictureBox.Image = My.Resources.Enabled
             MissionsLabel.Text = "Enabled"
         ElseIf MissionsLabel.Text = "Enabled" Then
-            MissionsPictureBox.Image = My.Resources.Enabled
+            MissionsPictureBox.Image = My.Resources.Disabled
             MissionsLabel.Text = "Disabled"
         End If
 

@@ -313,13 +313,13 @@ Namespace Algorithms
             index = 0
 
             While length > 0
-                hash += BitConverter.ToUInt16(bytes, index)
+                hash = CUInt((CULng(hash) + BitConverter.ToUInt16(bytes, index)) And UInt32.MaxValue)
                 ' Each block is read as two 16-bit words in host byte order (little-endian on x86
                 ' Windows). The first word was added above; the second is shifted and mixed in
                 ' here.
                 Dim tmp As UInteger = (BitConverter.ToUInt16(bytes, index + 2) << 11) Xor hash
                 hash = (hash << 16) Xor tmp
-                hash += (hash >> 11)
+                hash = CUInt((CULng(hash) + (hash >> 11)) And UInt32.MaxValue)
                 index += 4
                 length -= 1
             End While
@@ -328,30 +328,30 @@ Namespace Algorithms
             ' from bit 18 upward.
             Select Case remaining
                 Case 3
-                    hash += BitConverter.ToUInt16(bytes, index)
+                    hash = CUInt((CULng(hash) + BitConverter.ToUInt16(bytes, index)) And UInt32.MaxValue)
                     ' Shifts bind tighter than Xor in Visual Basic, so each of these lines reads
                     ' as hash Xor (hash << n).
                     hash = hash Xor hash << 16
                     hash = hash Xor CUInt(bytes(index + 2)) << 18
-                    hash += hash >> 11
+                    hash = CUInt((CULng(hash) + (hash >> 11)) And UInt32.MaxValue)
                 Case 2
-                    hash += BitConverter.ToUInt16(bytes, index)
+                    hash = CUInt((CULng(hash) + BitConverter.ToUInt16(bytes, index)) And UInt32.MaxValue)
                     hash = hash Xor hash << 11
-                    hash += hash >> 17
+                    hash = CUInt((CULng(hash) + (hash >> 17)) And UInt32.MaxValue)
                 Case 1
-                    hash += bytes(index)
+                    hash = CUInt((CULng(hash) + bytes(index)) And UInt32.MaxValue)
                     hash = hash Xor hash << 10
-                    hash += hash >> 1
+                    hash = CUInt((CULng(hash) + (hash >> 1)) And UInt32.MaxValue)
             End Select
 
             ' Final avalanche, which spreads the tail's bits across all 32 output bits. The steps
             ' must keep this order to give the same result.
             hash = hash Xor hash << 3
-            hash += hash >> 5
+            hash = CUInt((CULng(hash) + (hash >> 5)) And UInt32.MaxValue)
             hash = hash Xor hash << 4
-            hash += hash >> 17
+            hash = CUInt((CULng(hash) + (hash >> 17)) And UInt32.MaxValue)
             hash = hash Xor hash << 25
-            hash += hash >> 6
+            hash = CUInt((CULng(hash) + (hash >> 6)) And UInt32.MaxValue)
 
             ' Reversing the host's little-endian bytes returns the hash high byte first. For
             ' example, &H12345678 gives {&H12, &H34, &H56, &H78}.
