@@ -28,8 +28,7 @@ Public Class FormTests
             Form.ReadChecksum(Path)
 
             Dim Bytes As Byte() = IO.File.ReadAllBytes(Path)
-            Assert.Equal(New Byte(3) {}, Bytes.Skip(5348).Take(4).ToArray())
-            Assert.Equal(New Byte(3) {}, Bytes.Skip(5352).Take(4).ToArray())
+            Assert.Equal(New Byte(7) {}, Bytes.Skip(5348).Take(8).ToArray())
             Assert.Equal(0, Bytes(5909))
             Assert.Equal(Hex, BitConverter.ToString(Bytes, 28, Hex.Length \ 2).Replace("-", ""))
             Dim Crc As UInt32 = New Algorithms.CRC_32().Compute(Bytes.Skip(20).ToArray())
