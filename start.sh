@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Builds and starts the editor on this machine: the login stand-in on 127.0.0.1:8025 as the login
-# address, a display from Xvfb when none is set, and the xdg-open stand-in first on PATH.
+# address, and a display from Xvfb when none is set.
 set -e
 cd "$(dirname "$0")"
 dotnet build src -nologo -v q
@@ -14,4 +14,4 @@ if [ -z "$DISPLAY" ]; then
     sleep 1
 fi
 trap 'kill $login ${xvfb:-} 2>/dev/null' EXIT
-PATH="$PWD/stubs:$PATH" MONO_IOMAP=all mono $out/EarthDefenseForce2025OnlineModeE.exe
+MONO_IOMAP=all mono $out/EarthDefenseForce2025OnlineModeE.exe

@@ -21,13 +21,14 @@ Public Class AlgorithmTests
     Public Sub HashesThroughPS3AreBigEndian()
         Assert.Equal("E40C292C", Hex(New Fnv1aHasher32().Compute(Ascii("a"))))
         Assert.Equal("050C5D7E", Hex(New Fnv1Hasher32().Compute(Ascii("a"))))
+        Assert.Equal("64E49844", Hex(New MURMUR_HASH_1().Compute(Ascii("abc"))))
     End Sub
 
     <Fact>
     Public Sub SuperFastHashWrapsInsteadOfOverflowing()
-        ' "Wikipedia" used to throw OverflowException; FAF62185 is this class's arithmetic
-        ' (16-bit second word, shifted) worked out modulo 2^32 outside this code.
-        Assert.Equal("FAF62185", Hex(New SUPER_FAST_HASH().Compute(Ascii("Wikipedia"))))
+        ' "Wikipedia" used to throw OverflowException; B333DBFF is SuperFastHash of it,
+        ' computed outside this code (second word widened to 32 bits before the shift).
+        Assert.Equal("B333DBFF", Hex(New SUPER_FAST_HASH().Compute(Ascii("Wikipedia"))))
     End Sub
 
     <Fact>

@@ -317,7 +317,7 @@ Namespace Algorithms
                 ' Each block is read as two 16-bit words in host byte order (little-endian on x86
                 ' Windows). The first word was added above; the second is shifted and mixed in
                 ' here.
-                Dim tmp As UInteger = (BitConverter.ToUInt16(bytes, index + 2) << 11) Xor hash
+                Dim tmp As UInteger = (CUInt(BitConverter.ToUInt16(bytes, index + 2)) << 11) Xor hash
                 hash = (hash << 16) Xor tmp
                 hash = CUInt((CULng(hash) + (hash >> 11)) And UInt32.MaxValue)
                 index += 4

@@ -49,16 +49,13 @@ Public Class MURMUR_HASH_1
         End While
 
         ' Length is now between 0 and 3: the bytes left after the last full block.
-        Select Case Length
-            Case 3
-                Hash = CUInt((CULng(Hash) + (bytes(Index + 2) << 0)) And UInt32.MaxValue)
-            Case 2
-                Hash = CUInt((CULng(Hash) + (bytes(Index + 1) << 0)) And UInt32.MaxValue)
-            Case 1
-                Hash = CUInt((CULng(Hash) + bytes(Index + 0)) And UInt32.MaxValue)
-                Hash = CUInt((CULng(Hash) * Code) And UInt32.MaxValue)
-                Hash = Hash Xor Hash >> Bits
-        End Select
+        If Length = 3 Then Hash = CUInt((CULng(Hash) + (CUInt(bytes(Index + 2)) << 16)) And UInt32.MaxValue)
+        If Length >= 2 Then Hash = CUInt((CULng(Hash) + (CUInt(bytes(Index + 1)) << 8)) And UInt32.MaxValue)
+        If Length >= 1 Then
+            Hash = CUInt((CULng(Hash) + bytes(Index + 0)) And UInt32.MaxValue)
+            Hash = CUInt((CULng(Hash) * Code) And UInt32.MaxValue)
+            Hash = Hash Xor Hash >> Bits
+        End If
 
         ' This final mixing runs for every input, including when no bytes are left over.
         Hash = CUInt((CULng(Hash) * Code) And UInt32.MaxValue)
