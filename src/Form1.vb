@@ -95,6 +95,7 @@ Public Class Form1
             response = DirectCast(request.GetResponse(), System.Net.HttpWebResponse)
             reader = New System.IO.StreamReader(response.GetResponseStream())
             responseData = reader.ReadToEnd()
+            reader.Close()
 
             ' The reply is matched as a prefix built from "Id_006TLE", the username in the box and
             ' a three-digit code. Branches are tried in order and the first match wins.
@@ -376,6 +377,7 @@ Public Class Form1
             SaveInfoPanel.Visible = False
             ChecksumLabel.Visible = False
             ChecksumValueLabel.Visible = False
+            Exit Sub
         End If
 
         StatusLabel.Text = "Idle"
@@ -443,33 +445,35 @@ Public Class Form1
         Dim Little_Endian As Writer = New Writer(FilePath, Endian.Little, 0, System.IO.FileMode.Open, System.IO.FileAccess.Write, System.IO.FileShare.ReadWrite)
         Dim Big_Endian As Writer = New Writer(FilePath, Endian.Big, 0, System.IO.FileMode.Open, System.IO.FileAccess.Write, System.IO.FileShare.ReadWrite)
 
-        If LimitLabel.Text = "Enabled" Then
-            ' Two adjacent 4-byte little-endian ints: 5348 + 4 = 5352. Both get 0 here and 1 in
-            ' the other branch.
-            Little_Endian.Position = 5348
-            Little_Endian.Write(CInt(0))
-            Little_Endian.Position = 5352
-            Little_Endian.Write(CInt(0))
-            ' This single byte is written only in the Enabled branch; the Disabled branch leaves
-            ' it as it is.
-            Little_Endian.Position = 5909
-            Little_Endian.Write(CByte(0))
-        ElseIf LimitLabel.Text = "Disabled" Then
-            Little_Endian.Position = 5348
-            Little_Endian.Write(CInt(1))
-            Little_Endian.Position = 5352
-            Little_Endian.Write(CInt(1))
-        End If
+        Try
+            If LimitLabel.Text = "Enabled" Then
+                ' Two adjacent 4-byte little-endian ints: 5348 + 4 = 5352. Both get 0 here and 1 in
+                ' the other branch.
+                Little_Endian.Position = 5348
+                Little_Endian.Write(CInt(0))
+                Little_Endian.Position = 5352
+                Little_Endian.Write(CInt(0))
+                ' This single byte is written only in the Enabled branch; the Disabled branch leaves
+                ' it as it is.
+                Little_Endian.Position = 5909
+                Little_Endian.Write(CByte(0))
+            ElseIf LimitLabel.Text = "Disabled" Then
+                Little_Endian.Position = 5348
+                Little_Endian.Write(CInt(1))
+                Little_Endian.Position = 5352
+                Little_Endian.Write(CInt(1))
+            End If
 
-        If MissionsLabel.Text = "Enabled" Then
-            Little_Endian.Position = 28
-            ' The number of bytes written equals the hex text's length over two, so the text's
-            ' length decides how far past offset 28 the patch reaches.
-            Little_Endian.WriteHexString(MissionsHexTextBox.Text)
-        End If
-
-        Little_Endian.Close(True, True)
-        Big_Endian.Close(True, True)
+            If MissionsLabel.Text = "Enabled" Then
+                Little_Endian.Position = 28
+                ' The number of bytes written equals the hex text's length over two, so the text's
+                ' length decides how far past offset 28 the patch reaches.
+                Little_Endian.WriteHexString(MissionsHexTextBox.Text)
+            End If
+        Finally
+            Little_Endian.Close(True, True)
+            Big_Endian.Close(True, True)
+        End Try
 
     End Sub
 

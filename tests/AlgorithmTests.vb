@@ -15,6 +15,8 @@ Public Class AlgorithmTests
     Public Sub ShortSumsMatchPublishedValues()
         Assert.Equal("11E60398", Hex(New ADLER_32().Compute(Ascii("Wikipedia"))))
         Assert.Equal("CBF43926", New CRC_32().Compute(Ascii("123456789")).ToString("X8"))
+        ' 16843010 bytes of FF add up past 2^32, so the 32-bit sum wraps to FE.
+        Assert.Equal("000000FE", Hex(New ADDING().Compute(Enumerable.Repeat(CByte(255), 16843010).ToArray())))
     End Sub
 
     <Fact>

@@ -12,7 +12,7 @@ Public Class ADDING
         Dim Hash As UInt32 = 0
         For Each _Byte In Bytes
             _Int = _Byte
-            Hash += _Int
+            Hash = CUInt((CULng(Hash) + _Int) And UInt32.MaxValue)
         Next
         ' BitConverter uses machine order, little-endian on Windows. The reverse makes the result
         ' big-endian, so bytes 01 02 03 give 00 00 00 06.

@@ -244,7 +244,7 @@ Namespace Algorithms
 
             Return Compute(data)
         End Function
-        Public Function Compute(ByVal Stream As MemoryStream, ByVal Offset As Long, ByVal Length As Integer) As Byte()
+        Public Function Compute(ByVal Stream As Stream, ByVal Offset As Long, ByVal Length As Integer) As Byte()
             Dim data() As Byte, br As BinaryReader
 
             br = New BinaryReader(Stream)
