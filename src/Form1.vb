@@ -4,16 +4,15 @@ Public Class Form1
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        ' Both credential files live under the folder the executable starts from, not the user's
-        ' documents.
-        Dim DocumentsPath As String = Application.StartupPath
+        ' Both credential files live under the folder the executable starts from.
+        Dim ProgramPath As String = Application.StartupPath
 
-        If System.IO.File.Exists(DocumentsPath & "\Config\Clans\Id_.txt") Then
-            UsernameTextBox.Text = System.IO.File.ReadAllText(DocumentsPath & "\Config\Clans\Id_.txt")
+        If System.IO.File.Exists(ProgramPath & "\Config\Clans\Id_.txt") Then
+            UsernameTextBox.Text = System.IO.File.ReadAllText(ProgramPath & "\Config\Clans\Id_.txt")
         End If
 
-        If System.IO.File.Exists(DocumentsPath & "\Config\Clans\Pw_.txt") Then
-            PasswordTextBox.Text = System.IO.File.ReadAllText(DocumentsPath & "\Config\Clans\Pw_.txt")
+        If System.IO.File.Exists(ProgramPath & "\Config\Clans\Pw_.txt") Then
+            PasswordTextBox.Text = System.IO.File.ReadAllText(ProgramPath & "\Config\Clans\Pw_.txt")
         End If
 
     End Sub
@@ -73,7 +72,7 @@ Public Class Form1
         Dim reader As System.IO.StreamReader
         Dim data As System.IO.StreamWriter
         Dim responseData As String
-        Dim DocumentsPath As String
+        Dim ProgramPath As String
         ' Only the username is URL-escaped; the MD5 hex is plain ASCII. The same hash fills both
         ' password and passhash.
         Dim Post_Data = "username=" + Uri.EscapeDataString(If(Username, "")) + "&password=" + Password + "&passhash=" + Password
@@ -314,10 +313,10 @@ Public Class Form1
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             End If
-            DocumentsPath = Application.StartupPath
+            ProgramPath = Application.StartupPath
             ' Only the username is stored here; the password is not written back. If this write
             ' throws, the catch below still leaves Logged_In with the value set above.
-            System.IO.File.WriteAllText(DocumentsPath & "\Config\Clans\Id_.txt", UsernameTextBox.Text)
+            System.IO.File.WriteAllText(ProgramPath & "\Config\Clans\Id_.txt", UsernameTextBox.Text)
             response.Close()
         Catch ex As Exception
             ' Any network or file error ends up here and the function returns whatever Logged_In
@@ -333,10 +332,10 @@ Public Class Form1
     ''' Hashes the ASCII bytes of the text and returns 32 lowercase hex characters. Under
     ''' ASCIIEncoding, a non-ASCII character is replaced by "?" before hashing.
     ''' </summary>
-    Public Function MD5(ByVal number As String) As String
+    Public Function MD5(ByVal Value As String) As String
 
         Dim Encoding = New System.Text.ASCIIEncoding
-        Dim ByteSourceText = Encoding.GetBytes(number)
+        Dim ByteSourceText = Encoding.GetBytes(Value)
         Dim Md5ProviderCrypto = New System.Security.Cryptography.MD5CryptoServiceProvider
         Dim ByteHashedText = Md5ProviderCrypto.ComputeHash(ByteSourceText)
         Dim Hash As String = String.Empty
@@ -357,19 +356,19 @@ Public Class Form1
         ChecksumLabel.Visible = False
         ChecksumValueLabel.Visible = False
 
-        Dim [OF] As OpenFileDialog = New OpenFileDialog()
-        [OF].Title = "Open Save File"
-        [OF].Filter = "v25 Files(.v25)|*.v25"
+        Dim OpenDialog As OpenFileDialog = New OpenFileDialog()
+        OpenDialog.Title = "Open Save File"
+        OpenDialog.Filter = "v25 Files(.v25)|*.v25"
 
         ' On cancel the save controls are hidden again, but FilePath keeps any earlier selection.
-        If [OF].ShowDialog = Windows.Forms.DialogResult.OK Then
+        If OpenDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             SaveButton.Enabled = True
             SaveInfoPanel.Visible = True
             ChecksumLabel.Visible = True
             ChecksumValueLabel.Visible = True
             ' FilePath is shared by ReadChecksum, WriteFile and WriteChecksum, so it must be set
             ' before any of them run.
-            FilePath = [OF].FileName
+            FilePath = OpenDialog.FileName
             ReadChecksum(FilePath)
         Else
             StatusLabel.Text = "No File Was Selected"
