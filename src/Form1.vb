@@ -100,7 +100,6 @@ Public Class Form1
             ' a three-digit code. Branches are tried in order and the first match wins.
             If responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "001") Then
                 Logged_In = False
-                Logged_In = False
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
                 MsgBox("Logged In Successfully")
@@ -108,7 +107,6 @@ Public Class Form1
                 LoggedInPanel.Visible = False
                 End
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "002") Then
-                Logged_In = False
                 Logged_In = False
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -124,7 +122,6 @@ Public Class Form1
                 LoginInfoPanel.Visible = True
                 LoggedInPanel.Visible = False
                 Me.Close()
-                Logged_In = False
                 End
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "004") Then
                 Logged_In = False
@@ -134,10 +131,8 @@ Public Class Form1
                 LoginInfoPanel.Visible = True
                 LoggedInPanel.Visible = False
                 Me.Close()
-                Logged_In = False
                 End
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "005") Then
-                Logged_In = False
                 Logged_In = False
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -147,7 +142,6 @@ Public Class Form1
                 Me.Close()
                 End
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "011") Then
-                Logged_In = False
                 Logged_In = False
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -160,13 +154,11 @@ Public Class Form1
                 ' Codes 006 to 010 and 020 to 036 are the only ones that set Logged_In to True and
                 ' show the logged-in panel. Any other reply leaves it False.
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "007") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -174,13 +166,11 @@ Public Class Form1
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "008") Then
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "009") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -188,13 +178,11 @@ Public Class Form1
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "010") Then
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "020") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -202,13 +190,11 @@ Public Class Form1
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "021") Then
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "022") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -216,13 +202,11 @@ Public Class Form1
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "023") Then
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "024") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -230,13 +214,11 @@ Public Class Form1
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "025") Then
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "026") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -245,12 +227,10 @@ Public Class Form1
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "027") Then
                 Logged_In = True
                 GroupLabel.Text = "Clan Leader"
-                Logged_In = True
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "028") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -258,13 +238,11 @@ Public Class Form1
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "029") Then
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Leader"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "030") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -272,13 +250,11 @@ Public Class Form1
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "031") Then
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "032") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -286,13 +262,11 @@ Public Class Form1
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "033") Then
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "034") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
@@ -300,13 +274,11 @@ Public Class Form1
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "035") Then
                 Logged_In = True
-                Logged_In = True
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
                 LoginInfoPanel.Visible = False
                 LoggedInPanel.Visible = True
             ElseIf responseData.StartsWith("Id_006TLE" & UsernameTextBox.Text & "036") Then
-                Logged_In = True
                 Logged_In = True
                 GroupLabel.Text = "Clan Member"
                 UsernameLabel.Text = UsernameTextBox.Text
