@@ -32,7 +32,7 @@ Public Class Form1
             End If
 
         Else
-            Dim Result As MsgBoxResult = MsgBox("Admin Access was not found")
+            MsgBox("Admin Access was not found")
             Dim Strike_Process, Last_Strike_Process As Process
             ' The label's text is the strike counter. It is compared numerically at 2, 4 and 5,
             ' and the fifth strike ends the program.
@@ -40,16 +40,16 @@ Public Class Form1
 
             If StrikesLabel.Text = 2 Then
                 StrikesLabel.ForeColor = Color.Red
-                Dim Result2 As MsgBoxResult = MsgBox("User: " & UsernameTextBox.Text & " Reached their second strike. Join my Discord to help me find this person. Copy ID to clipboard?")
+                MsgBox("User: " & UsernameTextBox.Text & " Reached their second strike. Join my Discord to help me find this person. Copy ID to clipboard?")
                 Strike_Process = New Process()
                 Strike_Process.StartInfo.FileName = "https://community.example/strikes"
                 Strike_Process.Start()
             ElseIf StrikesLabel.Text = 4 Then
                 StrikesLabel.ForeColor = Color.DarkRed
-                Dim Result3 As MsgBoxResult = MsgBox("User: " & UsernameTextBox.Text & " Reached their fourth strike. Join my Discord to help me find this person. Unique Id Listed Below. Has Been Copied To Clipboard")
+                MsgBox("User: " & UsernameTextBox.Text & " Reached their fourth strike. Join my Discord to help me find this person. Unique Id Listed Below. Has Been Copied To Clipboard")
             ElseIf StrikesLabel.Text = 5 Then
                 StrikesLabel.ForeColor = Color.Black
-                Dim Result4 As MsgBoxResult = MsgBox("User: " & UsernameTextBox.Text & " Reached their fifth strike. This person has become a target for EDF2025 Community Mother Ship. Unique Id Listed Below. Has Been Copied To Clipboard")
+                MsgBox("User: " & UsernameTextBox.Text & " Reached their fifth strike. This person has become a target for EDF2025 Community Mother Ship. Unique Id Listed Below. Has Been Copied To Clipboard")
                 Last_Strike_Process = New Process()
                 Last_Strike_Process.StartInfo.FileName = "https://community.example/strikes"
                 Last_Strike_Process.Start()
@@ -293,7 +293,7 @@ Public Class Form1
         Catch ex As Exception
             ' Any network or file error ends up here and the function returns whatever Logged_In
             ' held, which the caller treats as a strike if False.
-            Dim Result As DialogResult = MessageBox.Show(ex.Message, "Notification", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message, "Notification", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Return Logged_In
@@ -374,7 +374,7 @@ Public Class Form1
             ReadChecksum(FilePath)
         Catch ex As Exception
             StatusLabel.Text = "Saving Failed"
-            Dim Result As MsgBoxResult = MsgBox("Execution Error: " & ex.Message, MsgBoxStyle.Critical, "Notification")
+            MsgBox("Execution Error: " & ex.Message, MsgBoxStyle.Critical, "Notification")
         End Try
 
         StatusLabel.Text = "Idle"
@@ -396,13 +396,11 @@ Public Class Form1
 
     Public Sub ReadChecksum(ByVal FilePath As String)
 
-        Dim Little_Endian As Reader = New Reader(FilePath, Endian.Little, 0, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
         Dim Big_Endian As Reader = New Reader(FilePath, Endian.Big, 0, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
         Big_Endian.Position = 16
         ' The four checksum bytes at offset 16 are shown as hex through the big-endian reader, the
         ' same order WriteChecksum writes them in.
         ChecksumValueLabel.Text = Big_Endian.ReadHexString(4)
-        Little_Endian.Close(True, True)
         Big_Endian.Close(True, True)
 
     End Sub
@@ -414,7 +412,6 @@ Public Class Form1
     Public Sub WriteFile(ByVal FilePath As String)
 
         Dim Little_Endian As Writer = New Writer(FilePath, Endian.Little, 0, System.IO.FileMode.Open, System.IO.FileAccess.Write, System.IO.FileShare.ReadWrite)
-        Dim Big_Endian As Writer = New Writer(FilePath, Endian.Big, 0, System.IO.FileMode.Open, System.IO.FileAccess.Write, System.IO.FileShare.ReadWrite)
 
         Try
             If LimitLabel.Text = "Enabled" Then
@@ -443,7 +440,6 @@ Public Class Form1
             End If
         Finally
             Little_Endian.Close(True, True)
-            Big_Endian.Close(True, True)
         End Try
 
     End Sub
@@ -452,11 +448,8 @@ Public Class Form1
 
         Dim Checksum_Data As Byte()
         Dim CRC_32 As Algorithms.CRC_32
-        Dim Read_Checksum_Little, Read_Checksum_Big As PackageIO.IO
-        Dim Little_Endian As Writer = New Writer(FilePath, Endian.Little, 0, System.IO.FileMode.Open, System.IO.FileAccess.Write, System.IO.FileShare.ReadWrite)
-        Dim Big_Endian As Writer = New Writer(FilePath, Endian.Big, 0, System.IO.FileMode.Open, System.IO.FileAccess.Write, System.IO.FileShare.ReadWrite)
+        Dim Read_Checksum_Big As PackageIO.IO
         CRC_32 = New Algorithms.CRC_32
-        Read_Checksum_Little = New PackageIO.IO(FilePath, Endian.Little, 0, System.IO.FileMode.Open, System.IO.FileAccess.ReadWrite, System.IO.FileShare.ReadWrite)
         Read_Checksum_Big = New PackageIO.IO(FilePath, Endian.Big, 0, System.IO.FileMode.Open, System.IO.FileAccess.ReadWrite, System.IO.FileShare.ReadWrite)
         ' The stored CRC-32 covers the bytes read from offset 20 onward, so the checksum field at
         ' 16..19 is never part of its own input.
@@ -466,10 +459,7 @@ Public Class Form1
         ' bytes ahead of the checked data, through the big-endian stream.
         Read_Checksum_Big.Position = 16
         Read_Checksum_Big.WriteUInt32(CRC_32.Compute(Checksum_Data))
-        Read_Checksum_Little.Close(True, False)
         Read_Checksum_Big.Close(True, False)
-        Little_Endian.Close(True, True)
-        Big_Endian.Close(True, True)
 
     End Sub
 
@@ -502,13 +492,13 @@ Public Class Form1
 
     Private Sub HavenButton_Click(sender As Object, e As EventArgs) Handles HavenButton.Click
 
-        Dim Browser As Process = Process.Start("https://discord.gg/example")
+        Process.Start("https://discord.gg/example")
 
     End Sub
 
     Private Sub SelraliaButton_Click(sender As Object, e As EventArgs) Handles SelraliaButton.Click
 
-        Dim Browser As Process = Process.Start("https://www.twitch.tv/selralia")
+        Process.Start("https://www.twitch.tv/selralia")
 
     End Sub
 
