@@ -386,7 +386,7 @@ Public Class Form1
         FileSavedProgressBar.Increment(5)
 
         ' Each tick adds 5, so twenty ticks reach 100 and stop the timer.
-        If FileSavedProgressBar.Value = "100" Then
+        If FileSavedProgressBar.Value = FileSavedProgressBar.Maximum Then
             SaveButton.Text = "Save"
             FileSavedProgressBar.Value = 0
             FileSavedTimer.Stop()
@@ -418,18 +418,18 @@ Public Class Form1
                 ' Two adjacent 4-byte little-endian ints: 5348 + 4 = 5352. Both get 0 here and 1 in
                 ' the other branch.
                 Little_Endian.Position = 5348
-                Little_Endian.Write(CInt(0))
+                Little_Endian.Write(0)
                 Little_Endian.Position = 5352
-                Little_Endian.Write(CInt(0))
+                Little_Endian.Write(0)
                 ' This single byte is written only in the Enabled branch; the Disabled branch leaves
                 ' it as it is.
                 Little_Endian.Position = 5909
                 Little_Endian.Write(CByte(0))
             ElseIf LimitLabel.Text = "Disabled" Then
                 Little_Endian.Position = 5348
-                Little_Endian.Write(CInt(1))
+                Little_Endian.Write(1)
                 Little_Endian.Position = 5352
-                Little_Endian.Write(CInt(1))
+                Little_Endian.Write(1)
             End If
 
             If MissionsLabel.Text = "Enabled" Then

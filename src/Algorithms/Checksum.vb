@@ -124,7 +124,7 @@ Namespace Algorithms
                 ' Add another bit-limited byte:
                 sh = sh + c
                 ' Cut off potential overflow:
-                sh = sh And 65535UI
+                sh = sh And UShort.MaxValue
 
                 ' Copy value to checksum:
                 checksum = sh
@@ -298,9 +298,8 @@ Namespace Algorithms
             ' Empty input returns a single zero byte, not four, so callers comparing fixed 4-byte
             ' hashes must handle length 0 on their own.
             If length = 0 Then
-                Dim y(0) As Byte
-                y(0) = Nothing
-                Return y
+                Dim Zero(0) As Byte
+                Return Zero
             End If
 
             ' The hash is seeded with the byte count, so inputs that differ only in length still
@@ -355,7 +354,7 @@ Namespace Algorithms
 
             ' Reversing the host's little-endian bytes returns the hash high byte first. For
             ' example, &H12345678 gives {&H12, &H34, &H56, &H78}.
-            bytes = BitConverter.GetBytes(CUInt(hash))
+            bytes = BitConverter.GetBytes(hash)
             Array.Reverse(bytes)
             Return bytes
         End Function
