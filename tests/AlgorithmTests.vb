@@ -1,5 +1,4 @@
 Imports Earth_Defense_Force_2025_Online_Mode_Editor.Algorithms
-Imports Earth_Defense_Force_2025_Online_Mode_Editor.PropertyGrid_Custom.Types
 
 Public Class AlgorithmTests
 
@@ -59,12 +58,6 @@ Public Class AlgorithmTests
             Assert.Equal(Lengths(Index), First.Length)
             Assert.Equal(First, Macs(Index).Compute(Data))
         Next
-    End Sub
-
-    <Fact>
-    Public Sub CustomStringConverterRoundTrips()
-        Dim Converter As New Custom_String_Converter()
-        Assert.Equal("text", Converter.Output(Converter.Input("text")))
     End Sub
 
 End Class

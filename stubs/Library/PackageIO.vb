@@ -40,12 +40,8 @@ Namespace PackageIO
             WriteBytes(Bytes)
         End Sub
 
-        ''' <summary>
-        ''' Other streams may hold the same file open, so every write reaches the file at once.
-        ''' </summary>
         Protected Sub WriteBytes(ByVal Bytes As Byte())
             Stream.Write(Bytes, 0, Bytes.Length)
-            Stream.Flush()
         End Sub
 
         Protected Function ReadBytes(ByVal Count As Integer) As Byte()
